@@ -408,6 +408,8 @@ Namespace Layers
                     operation = ImageBlender.BlendOperation.Blend_Luminosity
                 Case LayerBlendMode.MergePaint
                     operation = ImageBlender.BlendOperation.ROP_MergePaint
+                Case LayerBlendMode.Multiply
+                    operation = ImageBlender.BlendOperation.Blend_Multiply
                 Case LayerBlendMode.Normal
                     operation = ImageBlender.BlendOperation.Blend_Normal
                 Case LayerBlendMode.NotErase
