@@ -1,5 +1,5 @@
 ' Stand-in for DevComponents DotNetBar: a label that shows its markup text (<p>, <b>, <a href="">)
-' as readable text, built on LinkLabel so that the links in the text can be clicked.
+' as readable text, wrapped to its width, with links that can be clicked. Built on Label.
 
 Imports System.Text.RegularExpressions
 
@@ -25,74 +25,107 @@ Namespace DotNetBar
     End Class
     'class MarkupLinkClickEventArgs
 
+    ''' <summary>
+    ''' Paints its Text as markup: each paragraph on a new line, bold runs in bold and each a
+    ''' element as an underlined link.
+    ''' </summary>
     Public Class LabelX
-        Inherits LinkLabel
+        Inherits Label
 
-        Private _markup As String = ""
+        ''' <summary>
+        ''' One word as painted: its text, font, place and the href of the link it is in.
+        ''' </summary>
+        Private Class Word
+            Public Text As String
+            Public Bold As Boolean
+            Public HRef As String
+            Public Bounds As RectangleF
+        End Class
+
+        Private _lineAlignment As StringAlignment = StringAlignment.Center
+        Private _words As New List(Of Word)
 
         Public Event MarkupLinkClick(ByVal sender As Object, ByVal e As MarkupLinkClickEventArgs)
 
-        Public Sub New()
-            TextAlign = ContentAlignment.MiddleLeft
-        End Sub
-
-        ''' <summary>
-        ''' The markup as set. The label shows it as plain text: each paragraph on its own line,
-        ''' the tags left out and each a element as a link.
-        ''' </summary>
-        Public Shadows Property Text As String
-            Get
-                Return _markup
-            End Get
-            Set(ByVal value As String)
-                _markup = If(value, "")
-                Dim plain As New Text.StringBuilder
-                Dim areas As New List(Of LinkArea)
-                Dim hRefs As New List(Of String)
-                Dim linkStart As Integer = -1
-                For Each m As Match In Regex.Matches(_markup, "<(/?)(\w*)([^>]*)>|[^<]+")
-                    Dim tag As String = m.Groups(2).Value.ToLowerInvariant()
-                    If Not m.Value.StartsWith("<") Then
-                        plain.Append(Net.WebUtility.HtmlDecode(m.Value))
-                    ElseIf tag = "p" AndAlso m.Groups(1).Value = "" AndAlso plain.Length > 0 Then
-                        plain.Append(vbLf)
-                    ElseIf tag = "a" AndAlso m.Groups(1).Value = "" Then
-                        linkStart = plain.Length
-                        hRefs.Add(Regex.Match(m.Groups(3).Value, "href\s*=\s*""([^""]*)""").Groups(1).Value)
-                    ElseIf tag = "a" AndAlso linkStart >= 0 Then
-                        areas.Add(New LinkArea(linkStart, plain.Length - linkStart))
-                        linkStart = -1
-                    End If
-                Next
-                MyBase.Text = plain.ToString()
-                Links.Clear()
-                For i As Integer = 0 To areas.Count - 1
-                    Links.Add(areas(i).Start, areas(i).Length, hRefs(i))
-                Next
-            End Set
-        End Property
-
-        ''' <summary>
-        ''' The vertical alignment of the text; the text stays left aligned.
-        ''' </summary>
         Public Property TextLineAlignment As StringAlignment
             Get
-                Select Case TextAlign
-                    Case ContentAlignment.TopLeft
-                        Return StringAlignment.Near
-                    Case ContentAlignment.BottomLeft
-                        Return StringAlignment.Far
-                End Select
-                Return StringAlignment.Center
+                Return _lineAlignment
             End Get
             Set(ByVal value As StringAlignment)
-                TextAlign = {ContentAlignment.TopLeft, ContentAlignment.MiddleLeft, ContentAlignment.BottomLeft}(value)
+                _lineAlignment = value
+                Invalidate()
             End Set
         End Property
 
-        Protected Overrides Sub OnLinkClicked(ByVal e As LinkLabelLinkClickedEventArgs)
-            MyBase.OnLinkClicked(e)
-            RaiseEvent MarkupLinkClick(Me, New MarkupLinkClickEventArgs(CStr(e.Link.LinkData)))
+        ''' <summary>
+        ''' Splits the markup into words; Nothing stands for a paragraph break.
+        ''' </summary>
+        Private Function Parse() As List(Of Word)
+            Dim words As New List(Of Word)
+            Dim bold As Boolean
+            Dim hRef As String = Nothing
+            For Each m As Match In Regex.Matches(Text, "<(/?)(\w*)([^>]*)>|[^<\s]+\s*|\s+")
+                Dim opening As Boolean = m.Groups(1).Value = ""
+                Select Case If(m.Value.StartsWith("<"), m.Groups(2).Value.ToLowerInvariant(), Nothing)
+                    Case Nothing
+                        words.Add(New Word With {.Text = Net.WebUtility.HtmlDecode(m.Value), .Bold = bold, .HRef = hRef})
+                    Case "b"
+                        bold = opening
+                    Case "a"
+                        hRef = If(opening, Regex.Match(m.Groups(3).Value, "href\s*=\s*""([^""]*)""").Groups(1).Value, Nothing)
+                    Case "p"
+                        If opening AndAlso words.Count > 0 Then words.Add(Nothing)
+                End Select
+            Next
+            Return words
+        End Function
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Using format As StringFormat = CType(StringFormat.GenericTypographic.Clone(), StringFormat),
+                  boldFont As New Font(Font, FontStyle.Bold), linkFont As New Font(Font, FontStyle.Underline)
+                format.FormatFlags = format.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
+                _words = Parse()
+                Dim x, y As Single
+                Dim lineHeight As Single = Font.GetHeight(e.Graphics)
+                For Each w As Word In _words
+                    If w Is Nothing Then
+                        x = 0
+                        y += lineHeight
+                        Continue For
+                    End If
+                    Dim size As SizeF = e.Graphics.MeasureString(w.Text, If(w.Bold, boldFont, Font), PointF.Empty, format)
+                    If x > 0 AndAlso x + size.Width > Width Then
+                        x = 0
+                        y += lineHeight
+                    End If
+                    w.Bounds = New RectangleF(x, y, size.Width, lineHeight)
+                    x += size.Width
+                Next
+                Dim top As Single = {0, (Height - y - lineHeight) / 2, Height - y - lineHeight}(_lineAlignment)
+                For Each w As Word In _words
+                    If w Is Nothing Then Continue For
+                    w.Bounds.Offset(0, top)
+                    Dim wordFont As Font = If(w.HRef IsNot Nothing, linkFont, If(w.Bold, boldFont, Font))
+                    Using brush As New SolidBrush(If(w.HRef IsNot Nothing, SystemColors.HotTrack, If(Enabled, ForeColor, SystemColors.GrayText)))
+                        e.Graphics.DrawString(w.Text, wordFont, brush, w.Bounds.Location, format)
+                    End Using
+                Next
+            End Using
+        End Sub
+
+        Private Function LinkAt(ByVal aPoint As Point) As Word
+            Return _words.Find(Function(w) w IsNot Nothing AndAlso w.HRef IsNot Nothing AndAlso w.Bounds.Contains(aPoint))
+        End Function
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Cursor = If(LinkAt(e.Location) Is Nothing, Cursors.Default, Cursors.Hand)
+        End Sub
+
+        Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
+            MyBase.OnMouseClick(e)
+            Dim link As Word = LinkAt(e.Location)
+            If link IsNot Nothing Then RaiseEvent MarkupLinkClick(Me, New MarkupLinkClickEventArgs(link.HRef))
         End Sub
 
     End Class

@@ -112,7 +112,7 @@ Namespace DotNetBar.Controls
         Protected Overrides Sub OnDrawItem(ByVal e As DrawItemEventArgs)
             e.DrawBackground()
             If e.Index >= 0 Then
-                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPadding Or TextFormatFlags.EndEllipsis)
             End If
             e.DrawFocusRectangle()
             MyBase.OnDrawItem(e)
