@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' WinForms controls are made on the test threads, and Mono's WinForms serves one thread at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Bitmaps to feed the layer, and a way to raise a control's protected On... methods as the
 ''' control itself does when a user acts on it.

@@ -70,7 +70,7 @@ Namespace DotNetBar
             Dim y As Integer = 4
             Using bold As New Font(Control.DefaultFont, FontStyle.Bold)
                 For Each part As Object In New Object() {info.HeaderText, info.BodyText, info.BodyImage, info.FooterImage, info.FooterText}
-                    Dim s As Size
+                    Dim s As Size = Size.Empty
                     If TypeOf part Is Image Then
                         s = CType(part, Image).Size
                         If aGraphics IsNot Nothing Then aGraphics.DrawImage(part, 6, y, s.Width, s.Height)
