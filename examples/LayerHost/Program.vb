@@ -13,8 +13,8 @@ Module Program
     Private _image As Bitmap
     Private _item As ActionSequenceItem
     Private _applies As Boolean = True
-    Private _form As New Form
-    Private _preview As New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom}
+    Private _form As Form
+    Private _preview As PictureBox
 
     <STAThread()>
     Sub Main(ByVal aArgs() As String)
@@ -22,6 +22,9 @@ Module Program
             Console.Error.WriteLine("Usage: LayerHost INPUT OUTPUT [SETTINGS.xml] [trial|standard]")
             Environment.Exit(2)
         End If
+        ' Made after the usage check, so that the usage line needs no X display.
+        _form = New Form
+        _preview = New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom}
         Dim settings As String = Nothing, edition As String = Nothing
         For i As Integer = 2 To aArgs.Length - 1
             If aArgs(i) = "trial" OrElse aArgs(i) = "standard" Then edition = aArgs(i) Else settings = aArgs(i)
