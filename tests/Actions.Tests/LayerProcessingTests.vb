@@ -114,6 +114,13 @@ Public Class LayerProcessingTests
                 Assert.Equal(Color.FromArgb(128, 0, 0, 255).ToArgb(), Pixel(result, 0, 0))
             End Using
         End Using
+        ' Over a transparent pixel the layer keeps its own colour.
+        Using img As Bitmap = Solid(1, 1, Color.Transparent)
+            _opt.BlendMode = LayerBlendMode.Normal
+            Using result As Image = _layer.CommitLayer(_layer.CreateInitialLayerImage(img), img)
+                Assert.Equal(Color.FromArgb(128, 0, 0, 255).ToArgb(), Pixel(result, 0, 0))
+            End Using
+        End Using
     End Sub
 
     <Fact>

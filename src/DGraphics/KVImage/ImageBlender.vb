@@ -81,9 +81,14 @@ Namespace KVImage
                         b(c) = BlendChannel(CInt(s(c)), CInt(d(c)), aOperation)
                     Next
             End Select
-            Dim result As Integer = CInt(a + dA * (255 - a) / 255) << 24
+            ' Source over destination: where the destination is transparent, the source colour
+            ' stands in for the blend result.
+            Dim sA As Double = a / 255, dstA As Double = dA / 255
+            Dim outA As Double = sA + dstA * (1 - sA)
+            Dim result As Integer = CInt(outA * 255) << 24
             For c As Integer = 0 To 2
-                Dim v As Integer = CInt(d(c) + (Clamp(b(c)) - d(c)) * a / 255)
+                Dim mixed As Double = (1 - dstA) * s(c) + dstA * Clamp(b(c))
+                Dim v As Integer = If(outA > 0, CInt((sA * mixed + (1 - sA) * dstA * d(c)) / outA), 0)
                 result = result Or (v << (16 - 8 * c))
             Next
             Return result
