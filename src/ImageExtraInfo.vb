@@ -1,7 +1,7 @@
 Imports System.IO
 
 Public Interface IActionReqExtraInfo
-    Function [ApplyEx](ByVal aImage As Drawing.Image, ByVal aImageInfo As ImageExtraInfo) As ActionResult
+    Function ApplyEx(ByVal aImage As Drawing.Image, ByVal aImageInfo As ImageExtraInfo) As ActionResult
 End Interface
 
 Public NotInheritable Class ImageExtraInfo
