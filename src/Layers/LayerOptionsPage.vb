@@ -69,8 +69,8 @@ Public Class LayerOptionsPage
 
         cbImage.Checked = opt.UseImageAsSource
 
-        lOpacity1.Value = CInt(opt.Opacity1)
-        lOpacity2.Value = CInt(opt.Opacity2)
+        lOpacity1.Value = opt.Opacity1
+        lOpacity2.Value = opt.Opacity2
 
         cbBlend.SelectedIndex = opt.BlendMode
         cbFill.SelectedIndex = opt.OpacityFillType
