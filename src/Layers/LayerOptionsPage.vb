@@ -235,9 +235,9 @@ Public Class LayerOptionsPage
 
     Private Sub cbFill_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbFill.SelectedIndexChanged
         ' This runs before the guards so that the selection made in Prepare also sets the enabled
-        ' state. Opacity 2 is enabled only for fills past index 1, so the two solid fills use
+        ' state. Opacity 2 is enabled only for fills past SolidCircle, so the two solid fills use
         ' Opacity 1 alone.
-        lOpacity2.Enabled = (cbFill.SelectedIndex > 1)
+        lOpacity2.Enabled = (cbFill.SelectedIndex > LayerOpacityFillType.SolidCircle)
         If _loading Then Return
         If _silent Then Return
 
