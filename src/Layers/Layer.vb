@@ -488,9 +488,9 @@ Namespace Layers
                 Return Me.Name & _
                     " (" & Me.ActionsCount & " actions): " & _
                     "W=" & Me.Width & _
-                    Ifff(Of String)(Me.WidthAbsolute, "px", "%") & _
+                    IIf(Of String)(Me.WidthAbsolute, "px", "%") & _
                     ", H=" & Me.Height & _
-                    Ifff(Of String)(Me.HeightAbsolute, "px", "%") & _
+                    IIf(Of String)(Me.HeightAbsolute, "px", "%") & _
                     ", P=" & pos & _
                     ", Mode=" & Me.BlendMode.ToString()
             End Get

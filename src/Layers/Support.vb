@@ -8,8 +8,8 @@ Namespace Layers
         ''' <summary>
         ''' Both values are evaluated before the call, unlike the If operator.
         ''' </summary>
-        Friend Function Ifff(Of aType)(ByVal aE As Boolean, ByVal aT As aType, ByVal aF As aType) As aType
-            If aE Then Return aT Else Return aF
+        Friend Function IIf(Of T)(ByVal aExpression As Boolean, ByVal aTruePart As T, ByVal aFalsePart As T) As T
+            If aExpression Then Return aTruePart Else Return aFalsePart
         End Function
     End Module
     'module Support
