@@ -271,9 +271,8 @@ Public NotInheritable Class ActionOptionsSerializer
 
         Dim t As Type
         If Not Main.AssembliesLoaded Then
-            Dim a() As System.Reflection.Assembly = AppDomain.CurrentDomain.GetAssemblies()
-            For Each aas As System.Reflection.Assembly In a
-                Main.Assemblies.Add(aas)
+            For Each loaded As System.Reflection.Assembly In AppDomain.CurrentDomain.GetAssemblies()
+                Main.Assemblies.Add(loaded)
             Next
         End If
 
@@ -281,9 +280,9 @@ Public NotInheritable Class ActionOptionsSerializer
         ' element.
         Dim sAssemblyName As String = reader.GetAttribute("assembly")
         ' A match needs the exact assembly full name, version and public key token included.
-        For Each ass As System.Reflection.Assembly In Main.Assemblies
-            If ass.FullName = sAssemblyName Then
-                t = ass.GetType(reader.GetAttribute("type"))
+        For Each candidate As System.Reflection.Assembly In Main.Assemblies
+            If candidate.FullName = sAssemblyName Then
+                t = candidate.GetType(reader.GetAttribute("type"))
             End If
         Next
 
